@@ -1,0 +1,538 @@
+Imports System.Console
+Imports System.Environment
+Imports System.Runtime.CompilerServices
+Imports System.IO
+
+Public Class Form1
+    Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Dim args As String() = System.Environment.GetCommandLineArgs() ' get command line args as a string array object
+        Dim autoRun As Boolean ' do we auto-run with /R
+        Dim n As Integer ' temp var
+        Dim cte As Integer ' temp var
+        Dim temp As String ' temp var
+
+        ' Only an exact, case-sensitive "/R" as the first argument counts.
+        If args.Count > 1 AndAlso args(1) = "/R" Then ' we want to autorun, this was mentioned in msgbox2 later, but we need to check settings..
+            If My.Settings.iTunesXML = "" Or My.Settings.OutPath = "" Then
+                MsgBox("Cannot auto-run, there's no saved settings.")
+                autoRun = False ' disable autoRun
+            Else
+                autoRun = True
+            End If
+        End If
+
+        lblVerInfo1.Text = "iTunesXMLtoM3U"
+
+        ' Load settings
+        txtiTunesFile.Text = My.Settings.iTunesXML
+        txtTargetPath.Text = My.Settings.OutPath
+        txtPathTransforms.Text = My.Settings.PathTransforms
+        txtPlaylistExcludes.Text = My.Settings.ExcludeList
+        chkRemoveExistingM3Us.Checked = My.Settings.chkRemoveExistingM3U
+        chkReplaceHTML.Checked = My.Settings.chkReplaceHTML
+        chkSwapSlashes.Checked = My.Settings.chkSwapSlashes
+        chkExcludeSystemPlaylists.Checked = My.Settings.chkExcludeSystemPlaylists
+        txtPreM3UHeader.Text = My.Settings.PreM3UHeader
+
+        ' While debugging, the saved path is always replaced by the default.
+        If Debugger.IsAttached Then txtiTunesFile.Text = "%userprofile%\Music\iTunes\iTunes Music Library.xml"
+
+        If txtiTunesFile.Text = "" Then
+            txtiTunesFile.Text = "%userprofile%\Music\iTunes\iTunes Music Library.xml"
+        End If
+
+        ' The token is found case-insensitively, then the same span is replaced. Example:
+        ' "%userprofile%\Music" gives n=1 and cte=13, so the 13-character token is replaced.
+        n = InStr(UCase(txtiTunesFile.Text), "%USERPROFILE%")
+        If n > 0 Then
+            cte = InStr(n + 1, txtiTunesFile.Text, "%")
+            temp = Mid(txtiTunesFile.Text, n, cte - n + 1)
+            txtiTunesFile.Text = txtiTunesFile.Text.Replace(temp, Environment.GetFolderPath(SpecialFolder.UserProfile))
+        End If
+
+
+        Dim toolTip1 As New ToolTip()
+
+        toolTip1.AutomaticDelay = 200
+        toolTip1.AutoPopDelay = 5000
+
+        ' Set up the ToolTip text for the Button and Checkbox.
+        toolTip1.SetToolTip(btnPlaylistExcludes, "Show the playlists with checkboxes")
+        toolTip1.SetToolTip(txtTargetPath, "Output FOLDER to save the playlists in")
+        toolTip1.SetToolTip(txtPathTransforms, "Manual from to list PAIRS separated by the | (pipe) character, eg /M:/ | //MyNAS/Music/")
+        toolTip1.SetToolTip(txtPlaylistExcludes, "You can select from a list, or manually type keys separating with | (pipe) character")
+        toolTip1.SetToolTip(txtPreM3UHeader, "Text to be inserted before each playlist item saved to file")
+
+        GroupBox1.BringToFront()
+
+        ' Any other first argument only shows a hint, and the form opens normally.
+        If args.Count > 1 AndAlso args(1) <> "/R" Then
+            MsgBox("/R will auto-run the application with current settings.")
+        End If
+
+        ' This runs inside Load, before the form is shown, then the application exits.
+        If autoRun Then
+            ProcessTheFile(txtiTunesFile.Text, txtTargetPath.Text)
+            Console.WriteLine("iTunesXMLtoM3U completed auto-run.")
+            Application.Exit()
+        End If
+
+
+    End Sub
+
+
+    Private Sub ButtonProcess_Click(sender As Object, e As EventArgs) Handles btnProcess.Click
+        ProcessTheFile(txtiTunesFile.Text, txtTargetPath.Text)
+    End Sub
+
+    Private Sub ALGORITHM()
+
+    End Sub
+
+    Private Sub ProcessTheFile(ByVal sFileIn As String, ByVal sOutPath As String)
+        Dim oReader As StreamReader
+        Dim s As String = ""
+        Dim n As Integer
+        Dim cte As Integer
+        Dim path As String
+        Dim temp As String = ""
+        Dim fileloc As String = ""
+        Dim sPlaylistName As String = ""
+        Dim m3u3 As String = ""
+        Dim bDistinguished As Boolean
+        Dim bSmart As Boolean
+        Dim bMaster As Boolean
+        Dim bExclude As Boolean
+
+        Dim transformList As New List(Of String) ' make the path transform list
+        Dim sXform As String()
+        sXform = txtPathTransforms.Text.Split("|")
+        For Each temp In sXform
+            transformList.Add(Trim(temp))
+        Next
+        ' An empty box splits into one empty entry, which is odd, so processing stops here.
+        If transformList.Count Mod 2 = 1 Then
+            MessageBox.Show("You have " & transformList.Count & " path transforms, they must be in pairs - eg 2,4,6,8.", "Path Transform list error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+
+
+        Dim excludeList As New List(Of String) ' Make the exclude list
+        Dim sExcludes As String()
+        sExcludes = txtPlaylistExcludes.Text.Split("|")
+        For Each temp In sExcludes
+            excludeList.Add(Trim(temp))
+        Next
+
+        Do
+            n = InStr(n + 1, sFileIn, "\")
+            If n > 0 Then cte = n
+        Loop While n > 0
+
+        path = Mid(sFileIn, 1, cte)
+
+        ' A trailing backslash is needed for the Kill pattern to name files inside the folder.
+        If Microsoft.VisualBasic.Right(sOutPath, 1) <> "\" Then sOutPath = sOutPath + "\"
+
+        ' Any error from Kill is ignored so processing continues.
+        Try
+            ' Delete existing .M3U to start clean
+            If chkRemoveExistingM3Us.Checked Then Kill(sOutPath & "*.m3u")
+        Catch ex As Exception
+
+        End Try
+
+        Try
+            oReader = New StreamReader(sFileIn)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Could not open iTunes file!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
+
+        s = oReader.ReadLine
+        Dim sl As SortedList = New SortedList() ' create new sorted list
+        btnProcess.Text = "Processing..."
+
+        Dim iCount As Integer = 0
+        Dim M3UFileContents As MemoryStream = New MemoryStream(1024 * 64 * 4) ' 256K memory stream
+        Dim b1 As Byte()
+        Dim b2 As Byte
+        b1 = System.Text.Encoding.ASCII.GetBytes("#EXTM3U" & ControlChars.CrLf)
+
+        ' Single pass over the file with iCount as the state: 0 waits for a track's Track ID, 1
+        ' for its Location, 6 reads a playlist header, 7 writes that playlist's items, and 5
+        ' ignores lines until the next playlist. Tracks must come before playlists, because items
+        ' look up paths already stored in sl.
+        Do While Not IsNothing(s)
+            Application.DoEvents()
+            ' Checked outside the Select, so the flag may be set before the header; it is cleared
+            ' only when a header ends.
+            If InStr(s, "<key>Master</key>") > 0 Then bMaster = True
+
+            ' Get playlist ID and store in variable
+            If InStr(s, "<key>Playlist ID</key>") > 0 Then iCount = 6
+
+            Select Case iCount
+                Case 0 'Look for first key (Track ID)
+                    If InStr(s, "<key>Track ID</key>") > 0 Then
+                        n = InStr(s, "<integer>")
+                        cte = InStr(n, s, "</int")
+                        ' Example: "<key>Track ID</key><integer>42</integer>" gives n=20 and
+                        ' cte=31, so Mid(s, 29, 2) = "42". The 9 skips "<integer>".
+                        temp = Mid(s, n + 9, cte - n - 9)
+                        iCount = iCount + 1
+                    End If
+                Case 1 'Look for second key (Location)
+                    If InStr(s, "<key>Location</key>") > 0 Then
+                        n = InStr(s, "<string>")
+                        cte = InStr(n, s, "</string>")
+                        fileloc = Mid(s, n + 8, cte - n - 8)
+                        fileloc = fileloc.Replace("file://localhost", "")
+
+                        'Convert HTML in fileloc
+
+                        If chkReplaceHTML.Checked Then fileloc = HTMLtoASCII(fileloc)
+
+                        n = 0
+                        ' Pairs are applied in order, each to the previous result, so an earlier
+                        ' pair can change what a later one matches.
+                        Do While n < transformList.Count - 1
+                            fileloc = fileloc.Replace(transformList(n).ToString, transformList(n + 1).ToString)
+                            n = n + 2
+                        Loop
+
+                        If chkSwapSlashes.Checked Then fileloc = fileloc.Replace("/", "\") ' swap / for backslash \
+
+                        ' Keys are Track ID strings; SortedList.Add throws if the same ID appears
+                        ' twice.
+                        sl.Add(temp, fileloc)
+                        iCount = 0
+                    End If
+
+                Case 6
+                    If InStr(s, "<key>Distinguished Kind</key>") > 0 Then bDistinguished = True
+                    If InStr(s, "<key>Smart Info</key>") > 0 Then bSmart = True
+                    If InStr(s, "<key>Name</key>") > 0 Then
+                        n = InStr(s, "<string>")
+                        cte = InStr(n, s, "</string>")
+                        sPlaylistName = Mid(s, n + 8, cte - n - 8)
+                    End If
+
+                    If InStr(s, "<data>") > 0 Or InStr(s, "<array>") > 0 Then ' Signifies end of the 'header' info
+                        If bSmart Or bDistinguished Or bMaster Then bExclude = True ' Got smart or one of the ugly ones
+                        ' Names are compared exactly and case-sensitively as they appear in the
+                        ' XML, without HTML decoding, so exclude entries must match that raw form.
+                        If excludeList.IndexOf(sPlaylistName) = -1 And Not (bExclude And chkExcludeSystemPlaylists.Checked) Then
+                            ' Does not need to be excluded, so start saving this playlist
+                            ' Write the memory buffer to the M3U file
+                            Try
+                                ' Buffered bytes belong to the previous included playlist and are
+                                ' flushed only here or after the loop. Excluded playlists in
+                                ' between add nothing to the buffer.
+                                If M3UFileContents.Length > 0 Then
+                                    Debug.Print("Saving playlist '" & m3u3 & "', " & M3UFileContents.Length & " bytes")
+                                    Dim outFile As String = PlaylistFilePath(sOutPath, m3u3)
+                                    If outFile IsNot Nothing Then My.Computer.FileSystem.WriteAllBytes(outFile, M3UFileContents.ToArray, False)
+                                    M3UFileContents.SetLength(0)
+                                End If
+                            Catch
+
+                            End Try
+                            ' The name is set after the flush so the flushed bytes go to the
+                            ' previous playlist's file.
+                            m3u3 = sPlaylistName + ".m3u"
+                            Debug.Print("Accumulating tracks for playlist: " & m3u3)
+                            ' The header is written first, so an included playlist with no tracks
+                            ' still gets a file holding only #EXTM3U.
+                            M3UFileContents.Write(b1, 0, b1.Length) ' Write the M3U header line
+
+
+                            iCount = iCount + 1
+                        Else
+                            sPlaylistName = ""
+                            ' No Case matches 5, so lines are skipped until the next "Playlist ID"
+                            ' sets 6 again.
+                            iCount = 5 ' Found an exclude so waste bytes until the next playlist
+                        End If
+                        bDistinguished = False
+                        bSmart = False
+                        bMaster = False
+                        bExclude = False
+                    End If
+
+                Case 7
+                    If InStr(s, "<key>Track ID</key>") > 0 Then ' Play items sought here, appended to existing per-playlist file
+                        n = InStr(s, "<integer>")
+                        cte = InStr(n, s, "</integer>")
+                        temp = Mid(s, n + 9, cte - n - 9)
+
+                        ' The prefix is written as its own CRLF-terminated line before each entry.
+                        If Len(txtPreM3UHeader.Text) > 0 Then
+                            Dim len11 As Integer = Len(txtPreM3UHeader.Text)
+                            n = 1
+                            Do While n <= len11
+                                ' Each character becomes one byte via Asc, so the file is in the
+                                ' system ANSI code page, not UTF-8.
+                                b2 = Asc(Mid(txtPreM3UHeader.Text, n, 1))
+                                M3UFileContents.WriteByte(b2)
+                                n = n + 1
+                            Loop
+                            M3UFileContents.WriteByte(13)
+                            M3UFileContents.WriteByte(10)
+                        End If
+
+                        ' A Track ID missing from sl gives Nothing, and Len(Nothing) is 0, so the
+                        ' entry becomes an empty line.
+                        Dim len1 = Len(sl(temp))
+                        n = 1
+                        Do While n <= len1
+                            b2 = Asc(Mid(sl(temp), n, 1))
+                            M3UFileContents.WriteByte(b2)
+                            n = n + 1
+                        Loop
+                        M3UFileContents.WriteByte(13)
+                        M3UFileContents.WriteByte(10)
+                    End If
+
+            End Select
+
+            s = oReader.ReadLine
+        Loop
+
+        ' Write out the last playlist
+        Try
+            If M3UFileContents.Length > 0 Then
+                Debug.Print("Saving playlist '" & m3u3 & "', " & M3UFileContents.Length & " bytes")
+                Dim outFile As String = PlaylistFilePath(sOutPath, m3u3)
+                If outFile IsNot Nothing Then My.Computer.FileSystem.WriteAllBytes(outFile, M3UFileContents.ToArray, False)
+                M3UFileContents.SetLength(0) ' Clean out stream so it can be used again for same file, or next file
+            End If
+        Catch
+
+        End Try
+        btnProcess.Text = "Process iTunes XML to Playlists"
+        Application.DoEvents()
+
+    End Sub
+
+
+    Private Function PlaylistFilePath(ByVal sOutPath As String, ByVal sFileName As String) As String
+        Dim baseDir As String = System.IO.Path.GetFullPath(sOutPath)
+        If Not baseDir.EndsWith("\") Then baseDir &= "\"
+        Dim fullName As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(baseDir, sFileName))
+        ' A name that resolves outside the output folder, such as "..\x.m3u", gives Nothing, and
+        ' the callers then write no file for that playlist.
+        If Not fullName.StartsWith(baseDir, StringComparison.OrdinalIgnoreCase) Then Return Nothing
+        Return fullName
+    End Function
+
+    Private Sub BtniTunesFile_Click(sender As Object, e As EventArgs) Handles BtniTunesFile.Click
+
+        Dim n As Integer
+        Dim cte As Integer
+        Dim path As String
+
+        Do
+            n = InStr(n + 1, txtiTunesFile.Text, "\")
+            If n > 0 Then cte = n
+        Loop While n > 0
+
+        path = Mid(txtiTunesFile.Text, 1, cte)
+
+        ' The dialog starts in the folder of the current path. With no backslash, cte stays 0 and
+        ' the start folder is empty.
+        Using file As New OpenFileDialog
+            file.Title = "Choose iTunes XML file"
+            file.InitialDirectory = path
+            file.Filter = "iTunes XML (*.xml)|*.xml|All files (*.*)|*.*"
+            file.FilterIndex = 1
+            file.RestoreDirectory = True
+            If file.ShowDialog() = DialogResult.OK Then txtiTunesFile.Text = file.FileName
+        End Using
+
+    End Sub
+
+    Private Sub BtnTargetPath_Click(sender As Object, e As EventArgs) Handles btnTargetPath.Click
+        Using dlg As New FolderBrowserDialogEx.OpenFolderDialog
+            dlg.InitialFolder = txtTargetPath.Text
+            If dlg.ShowDialog(Me) = DialogResult.OK Then
+                txtTargetPath.Text = dlg.Folder
+            Else
+                Debug.Print(DialogResult)
+            End If
+        End Using
+
+    End Sub
+
+    Private Function HTMLtoASCII(ByVal s2 As String) As String
+        Dim n As Integer
+        Dim str1 As String
+        Dim cte As Integer
+        Dim temp As String
+        Dim temp2 As String
+
+
+        'Convert HTML in s2
+        If InStr(s2, "%") > 0 Then
+            ' UrlDecode turns "+" into a space. When a literal "+" is present, only the %XX runs
+            ' are decoded.
+            If InStr(s2, "+") = 0 Then
+                s2 = System.Net.WebUtility.UrlDecode(s2)
+            Else
+                Do While InStr(s2, "%") > 0
+                    n = InStr(s2, "%")
+                    cte = n + 3
+                    ' Consecutive %XX groups decode together, so multi-byte sequences like
+                    ' "%C3%A9" become one character ("é").
+                    Do While Mid(s2, cte, 1) = "%"
+                        cte = cte + 3
+                    Loop
+                    temp = Mid(s2, n, cte - n)
+                    temp2 = System.Net.WebUtility.UrlDecode(temp)
+                    s2 = Mid(s2, 1, n - 1) + temp2 + Mid(s2, cte, 999)
+
+                Loop
+            End If
+        End If
+
+        ' Handles numeric entities with up to three digits. Example: "&#38;" has cte-n = 4, so
+        ' Chr(38) = "&" replaces every occurrence.
+        n = InStr(s2, "&#")
+        Do While n > 0
+            cte = InStr(n, s2, ";")
+            If (cte > n And (cte - n) < 6) Then
+                temp = Mid(s2, n, cte - n + 1)
+                str1 = Chr(Val(Mid(temp, 3, cte - n - 2)))
+                s2 = s2.Replace(temp, str1)
+            End If
+            n = InStr(s2, "&#")
+        Loop
+        Return s2
+
+    End Function
+
+    Private Sub GroupBoxClose_Click(sender As Object, e As EventArgs) Handles GroupBoxClose.Click
+        Dim sb As New System.Text.StringBuilder
+        For Each itm In CheckedListBox1.CheckedItems
+            sb.Append(itm)
+            sb.Append(" | ")
+        Next
+        ' Removes the trailing " | ". With nothing checked, the text becomes empty.
+        If sb.Length >= 3 Then sb.Remove(Len(sb.ToString) - 3, 3)
+        ' Rebuilt only from checked items, so typed excludes not shown in the list are dropped.
+        txtPlaylistExcludes.Text = sb.ToString
+        GroupBox1.Visible = False
+        Panel1.Enabled = True
+    End Sub
+
+    Private Sub BtnPlaylistExcludes_Click(sender As Object, e As EventArgs) Handles btnPlaylistExcludes.Click
+        Dim n As Integer
+        Dim cte As Integer
+        Dim temp As String
+        Dim sl As String
+
+
+        GroupBox1.Visible = True
+        Panel1.Enabled = False
+        CheckedListBox1.Items.Clear()
+        CheckedListBox1.Visible = True
+
+        Dim excludeList As New List(Of String) ' Make the exclude list
+        Dim sExcludes As String()
+        sExcludes = txtPlaylistExcludes.Text.Split("|")
+        For Each temp In sExcludes
+            Debug.Print("'" & Trim(temp) & "'")
+            excludeList.Add(Trim(temp))
+        Next
+
+
+        Dim oReader As StreamReader
+        Dim s As String
+        Dim sPlaylistName As String = ""
+        Dim myID As Integer
+        Dim bDistinguished As Boolean
+        Dim bSmart As Boolean
+        Dim bMaster As Boolean
+        Dim bExclude As Boolean
+
+        sl = txtiTunesFile.Text
+        Try
+            oReader = New StreamReader(sl)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Could not open iTunes file!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
+
+        s = oReader.ReadLine
+        Do While Not IsNothing(s)
+            Application.DoEvents()
+
+            If InStr(s, "<key>Playlist ID</key>") > 0 Then myID = 6
+
+            If InStr(s, "<key>Master</key>") > 0 Then bMaster = True
+
+            If myID = 6 Then
+                If InStr(s, "<key>Distinguished Kind</key>") > 0 Then bDistinguished = True
+                If InStr(s, "<key>Smart Info</key>") > 0 Then bSmart = True
+                If InStr(s, "<key>Name</key>") > 0 Then
+                    n = InStr(s, "<string>")
+                    cte = InStr(n, s, "</string>")
+                    temp = Mid(s, n + 8, cte - n - 8)
+                    sPlaylistName = temp
+                End If
+
+                If InStr(s, "<data>") > 0 Or InStr(s, "<array>") > 0 Then ' Signifies end of the 'header' info
+
+                    If bSmart Or bDistinguished Or bMaster Then
+                        bExclude = True ' Got smart or one of the ugly ones
+                    End If
+
+
+                    Dim Ind As Integer = excludeList.IndexOf(sPlaylistName)
+                    Dim bEx As Boolean = Not Ind = -1
+                    ' With the system filter on, system playlists are not offered at all, so they
+                    ' cannot be checked.
+                    If Not (bExclude And chkExcludeSystemPlaylists.Checked) Then CheckedListBox1.Items.Add(sPlaylistName, bEx)
+
+                    bEx = False
+                    sPlaylistName = ""
+                    bDistinguished = False
+                    bSmart = False
+                    bMaster = False
+                    bExclude = False
+                    ' 5 stops header parsing until the next "Playlist ID", matching
+                    ' ProcessTheFile.
+                    myID = 5 ' Waste bytes until the next playlist
+                End If
+
+            End If
+            s = oReader.ReadLine
+        Loop
+        Debug.Print("done reading playlists")
+        excludeList.Clear()
+    End Sub
+
+    Private Sub ButtonSaveSettings_Click(sender As Object, e As EventArgs) Handles btnSaveSettings.Click
+        SaveSettings()
+    End Sub
+
+    ''' <summary>
+    ''' The keys must match those read in Form1_Load for a later /R run to see them.
+    ''' </summary>
+    Private Sub SaveSettings()
+        ' Save settings to config file.
+        My.Settings.iTunesXML = txtiTunesFile.Text
+        My.Settings.OutPath = txtTargetPath.Text
+        My.Settings.PathTransforms = txtPathTransforms.Text
+        My.Settings.ExcludeList = txtPlaylistExcludes.Text
+        My.Settings.chkRemoveExistingM3U = chkRemoveExistingM3Us.Checked
+        My.Settings.chkReplaceHTML = chkReplaceHTML.Checked
+        My.Settings.chkSwapSlashes = chkSwapSlashes.Checked
+        My.Settings.chkExcludeSystemPlaylists = chkExcludeSystemPlaylists.Checked
+        My.Settings.PreM3UHeader = txtPreM3UHeader.Text
+        My.Settings.Save()
+
+    End Sub
+
+
+End Class
