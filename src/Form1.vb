@@ -110,7 +110,8 @@ Public Class Form1
         For Each temp In sXform
             transformList.Add(Trim(temp))
         Next
-        ' An empty box splits into one empty entry, which is odd, so processing stops here.
+        ' An empty box splits into one empty entry; it means no transforms.
+        If transformList.Count = 1 AndAlso transformList(0) = "" Then transformList.Clear()
         If transformList.Count Mod 2 = 1 Then
             MessageBox.Show("You have " & transformList.Count & " path transforms, they must be in pairs - eg 2,4,6,8.", "Path Transform list error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -318,7 +319,7 @@ Public Class Form1
 
     Private Function PlaylistFilePath(ByVal sOutPath As String, ByVal sFileName As String) As String
         Dim baseDir As String = System.IO.Path.GetFullPath(sOutPath)
-        If Not baseDir.EndsWith("\") Then baseDir &= "\"
+        If Not baseDir.EndsWith(System.IO.Path.DirectorySeparatorChar) Then baseDir &= System.IO.Path.DirectorySeparatorChar
         Dim fullName As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(baseDir, sFileName))
         ' A name that resolves outside the output folder, such as "..\x.m3u", gives Nothing, and
         ' the callers then write no file for that playlist.
