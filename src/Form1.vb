@@ -334,13 +334,13 @@ Public Class Form1
         Dim path As String
 
         Do
-            n = InStr(n + 1, txtiTunesFile.Text, "\")
+            n = InStr(n + 1, txtiTunesFile.Text.Replace("/", "\"), "\")
             If n > 0 Then cte = n
         Loop While n > 0
 
         path = Mid(txtiTunesFile.Text, 1, cte)
 
-        ' The dialog starts in the folder of the current path. With no backslash, cte stays 0 and
+        ' The dialog starts in the folder of the current path. With no \ or /, cte stays 0 and
         ' the start folder is empty.
         Using file As New OpenFileDialog
             file.Title = "Choose iTunes XML file"
