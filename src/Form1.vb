@@ -153,11 +153,13 @@ Public Class Form1
         s = oReader.ReadLine
         Dim sl As SortedList = New SortedList() ' create new sorted list
         btnProcess.Text = "Processing..."
+        btnProcess.Enabled = False ' Application.DoEvents below must not start a second run
 
         Dim iCount As Integer = 0
         Dim M3UFileContents As MemoryStream = New MemoryStream(1024 * 64 * 4) ' 256K memory stream
         Dim b1 As Byte()
-        Dim b2 As Byte
+        Dim b2 As Byte()
+        Dim ansi As System.Text.Encoding = System.Text.Encoding.GetEncoding(Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
         b1 = System.Text.Encoding.ASCII.GetBytes("#EXTM3U" & ControlChars.CrLf)
 
         ' Single pass over the file with iCount as the state: 0 waits for a track's Track ID, 1
@@ -172,6 +174,8 @@ Public Class Form1
 
             ' Get playlist ID and store in variable
             If InStr(s, "<key>Playlist ID</key>") > 0 Then iCount = 6
+            ' A track with no Location, such as one kept only online, gets no path.
+            If InStr(s, "<key>Track ID</key>") > 0 And iCount = 1 Then iCount = 0
 
             Select Case iCount
                 Case 0 'Look for first key (Track ID)
@@ -236,8 +240,9 @@ Public Class Form1
                                     If outFile IsNot Nothing Then My.Computer.FileSystem.WriteAllBytes(outFile, M3UFileContents.ToArray, False)
                                     M3UFileContents.SetLength(0)
                                 End If
-                            Catch
-
+                            Catch ex As Exception
+                                M3UFileContents.SetLength(0)
+                                MessageBox.Show(ex.Message, "Could not write playlist!", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End Try
                             ' The name is set after the flush so the flushed bytes go to the
                             ' previous playlist's file.
@@ -272,10 +277,10 @@ Public Class Form1
                             Dim len11 As Integer = Len(txtPreM3UHeader.Text)
                             n = 1
                             Do While n <= len11
-                                ' Each character becomes one byte via Asc, so the file is in the
-                                ' system ANSI code page, not UTF-8.
-                                b2 = Asc(Mid(txtPreM3UHeader.Text, n, 1))
-                                M3UFileContents.WriteByte(b2)
+                                ' Each character is written in the system ANSI code page, not UTF-8:
+                                ' one byte, or two where the page has two-byte characters.
+                                b2 = ansi.GetBytes(Mid(txtPreM3UHeader.Text, n, 1))
+                                M3UFileContents.Write(b2, 0, b2.Length)
                                 n = n + 1
                             Loop
                             M3UFileContents.WriteByte(13)
@@ -287,8 +292,8 @@ Public Class Form1
                         Dim len1 = Len(sl(temp))
                         n = 1
                         Do While n <= len1
-                            b2 = Asc(Mid(sl(temp), n, 1))
-                            M3UFileContents.WriteByte(b2)
+                            b2 = ansi.GetBytes(Mid(sl(temp), n, 1))
+                            M3UFileContents.Write(b2, 0, b2.Length)
                             n = n + 1
                         Loop
                         M3UFileContents.WriteByte(13)
@@ -299,6 +304,7 @@ Public Class Form1
 
             s = oReader.ReadLine
         Loop
+        oReader.Close()
 
         ' Write out the last playlist
         Try
@@ -308,10 +314,11 @@ Public Class Form1
                 If outFile IsNot Nothing Then My.Computer.FileSystem.WriteAllBytes(outFile, M3UFileContents.ToArray, False)
                 M3UFileContents.SetLength(0) ' Clean out stream so it can be used again for same file, or next file
             End If
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Could not write playlist!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         btnProcess.Text = "Process iTunes XML to Playlists"
+        btnProcess.Enabled = True
         Application.DoEvents()
 
     End Sub
@@ -380,8 +387,9 @@ Public Class Form1
             If InStr(s2, "+") = 0 Then
                 s2 = System.Net.WebUtility.UrlDecode(s2)
             Else
-                Do While InStr(s2, "%") > 0
-                    n = InStr(s2, "%")
+                ' The search goes on after the decoded text, so a "%" that it holds is kept.
+                Do While InStr(n + 1, s2, "%") > 0
+                    n = InStr(n + 1, s2, "%")
                     cte = n + 3
                     ' Consecutive %XX groups decode together, so multi-byte sequences like
                     ' "%C3%A9" become one character ("é").
@@ -391,13 +399,15 @@ Public Class Form1
                     temp = Mid(s2, n, cte - n)
                     temp2 = System.Net.WebUtility.UrlDecode(temp)
                     s2 = Mid(s2, 1, n - 1) + temp2 + Mid(s2, cte, 999)
+                    n = n + Len(temp2) - 1
 
                 Loop
             End If
         End If
 
         ' Handles numeric entities with up to three digits. Example: "&#38;" has cte-n = 4, so
-        ' Chr(38) = "&" replaces every occurrence.
+        ' Chr(38) = "&" replaces every occurrence. Any other "&#" is kept, and the search goes on
+        ' after it.
         n = InStr(s2, "&#")
         Do While n > 0
             cte = InStr(n, s2, ";")
@@ -406,7 +416,7 @@ Public Class Form1
                 str1 = Chr(Val(Mid(temp, 3, cte - n - 2)))
                 s2 = s2.Replace(temp, str1)
             End If
-            n = InStr(s2, "&#")
+            n = InStr(n + 1, s2, "&#")
         Loop
         Return s2
 
@@ -509,6 +519,7 @@ Public Class Form1
             End If
             s = oReader.ReadLine
         Loop
+        oReader.Close()
         Debug.Print("done reading playlists")
         excludeList.Clear()
     End Sub

@@ -50,15 +50,61 @@ Public Class ProcessTests
         Assert.Equal({"Chill.m3u", "Notes.txt", "Plus.m3u", "Road Trip.m3u"}, Written(folder))
     End Sub
 
+    ' Replaces text in the library that form reads.
+    Private Sub EditLibrary(form As Form1, text As String, replacement As String)
+        File.WriteAllText(form.txtiTunesFile.Text, File.ReadAllText(form.txtiTunesFile.Text).Replace(text, replacement))
+    End Sub
+
     <Fact>
-    Sub ItemLinesTakeThePreHeaderAndKeepAPlusInTheLocation()
+    Sub ItemLinesTakeThePreHeaderAndKeepAPlusAPercentAndALongEntityInTheLocation()
         Dim folder = NewFolder()
         Using form = OpenOn(folder, "")
+            EditLibrary(form, "A+B%20C", "A+B%20%2541%20C%25&#8217;")
             form.txtPreM3UHeader.Text = "#EXTINF:-1"
             form.chkSwapSlashes.Checked = False
             ProcessWithNoMessage(form)
         End Using
-        Assert.Equal(M3U("#EXTM3U", "#EXTINF:-1", "/M:/Rock/A+B C.mp3"), File.ReadAllBytes(Path.Combine(folder, "out", "Plus.m3u")))
+        Assert.Equal(M3U("#EXTM3U", "#EXTINF:-1", "/M:/Rock/A+B %41 C%&#8217;.mp3"), File.ReadAllBytes(Path.Combine(folder, "out", "Plus.m3u")))
+    End Sub
+
+    <Fact>
+    Sub ItemLinesAreInTheSystemCodePageWithItsTwoByteCharacters()
+        Dim folder = NewFolder()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+        Try
+            Using form = OpenOn(folder, "")
+                EditLibrary(form, "A+B%20C", "%E6%97%A5%E6%9C%AC")
+                form.txtPreM3UHeader.Text = "#日本"
+                ProcessWithNoMessage(form)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        ' 日本 in code page 932 (Shift JIS) is 93 FA 96 7B.
+        Dim japan = ChrW(&H93) & ChrW(&HFA) & ChrW(&H96) & ChrW(&H7B)
+        Assert.Equal(M3U("#EXTM3U", "#" & japan, "\M:\Rock\" & japan & ".mp3"), File.ReadAllBytes(Path.Combine(folder, "out", "Plus.m3u")))
+    End Sub
+
+    <Fact>
+    Sub ATrackWithNoLocationGetsAnEmptyLineAndTheNextTrackItsOwnPath()
+        Dim folder = NewFolder()
+        Using form = OpenOn(folder, "")
+            EditLibrary(form, "<key>Location</key><string>file://localhost/M:/Rock/One%20Song.mp3</string>", "")
+            ProcessWithNoMessage(form)
+        End Using
+        Assert.Equal(M3U("#EXTM3U", "\M:\Pop\Café & Bar.mp3", ""), File.ReadAllBytes(Path.Combine(folder, "out", "Road Trip.m3u")))
+    End Sub
+
+    <Fact>
+    Sub APlaylistThatCannotBeWrittenShowsAMessageAndAddsNothingToTheNext()
+        Dim folder = NewFolder()
+        Using form = OpenOn(folder, "")
+            EditLibrary(form, "Road Trip", "Road/Trip")
+            Assert.Equal({"Could not write playlist!"}, Dismissing(AddressOf form.btnProcess.PerformClick))
+        End Using
+        Assert.Equal({"Chill.m3u", "Plus.m3u"}, Written(folder))
+        Assert.Equal(M3U("#EXTM3U", "\M:\Rock\One Song.mp3"), File.ReadAllBytes(Path.Combine(folder, "out", "Chill.m3u")))
     End Sub
 
     <Fact>
