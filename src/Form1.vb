@@ -1,6 +1,4 @@
-Imports System.Console
 Imports System.Environment
-Imports System.Runtime.CompilerServices
 Imports System.IO
 
 Public Class Form1
@@ -83,10 +81,6 @@ Public Class Form1
 
     Private Sub ButtonProcess_Click(sender As Object, e As EventArgs) Handles btnProcess.Click
         ProcessTheFile(txtiTunesFile.Text, txtTargetPath.Text)
-    End Sub
-
-    Private Sub ALGORITHM()
-
     End Sub
 
     Private Sub ProcessTheFile(ByVal sFileIn As String, ByVal sOutPath As String)
