@@ -149,14 +149,14 @@ Public Class Form1
         btnProcess.Text = "Processing..."
         btnProcess.Enabled = False ' Application.DoEvents below must not start a second run
 
-        Dim iCount As Integer = 0
+        Dim iState As Integer = 0
         Dim M3UFileContents As MemoryStream = New MemoryStream(1024 * 64 * 4) ' 256K memory stream
         Dim b1 As Byte()
         Dim b2 As Byte()
         Dim ansi As System.Text.Encoding = System.Text.Encoding.GetEncoding(Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
         b1 = System.Text.Encoding.ASCII.GetBytes("#EXTM3U" & ControlChars.CrLf)
 
-        ' Single pass over the file with iCount as the state: 0 waits for a track's Track ID, 1
+        ' Single pass over the file with iState as its state: 0 waits for a track's Track ID, 1
         ' for its Location, 6 reads a playlist header, 7 writes that playlist's items, and 5
         ' ignores lines until the next playlist. Tracks must come before playlists, because items
         ' look up paths already stored in sl.
@@ -167,11 +167,11 @@ Public Class Form1
             If InStr(s, "<key>Master</key>") > 0 Then bMaster = True
 
             ' Get playlist ID and store in variable
-            If InStr(s, "<key>Playlist ID</key>") > 0 Then iCount = 6
+            If InStr(s, "<key>Playlist ID</key>") > 0 Then iState = 6
             ' A track with no Location, such as one kept only online, gets no path.
-            If InStr(s, "<key>Track ID</key>") > 0 And iCount = 1 Then iCount = 0
+            If InStr(s, "<key>Track ID</key>") > 0 And iState = 1 Then iState = 0
 
-            Select Case iCount
+            Select Case iState
                 Case 0 'Look for first key (Track ID)
                     If InStr(s, "<key>Track ID</key>") > 0 Then
                         n = InStr(s, "<integer>")
@@ -179,7 +179,7 @@ Public Class Form1
                         ' Example: "<key>Track ID</key><integer>42</integer>" gives n=20 and
                         ' cte=31, so Mid(s, 29, 2) = "42". The 9 skips "<integer>".
                         temp = Mid(s, n + 9, cte - n - 9)
-                        iCount = iCount + 1
+                        iState = iState + 1
                     End If
                 Case 1 'Look for second key (Location)
                     If InStr(s, "<key>Location</key>") > 0 Then
@@ -205,7 +205,7 @@ Public Class Form1
                         ' Keys are Track ID strings; SortedList.Add throws if the same ID appears
                         ' twice.
                         sl.Add(temp, fileloc)
-                        iCount = 0
+                        iState = 0
                     End If
 
                 Case 6
@@ -247,12 +247,12 @@ Public Class Form1
                             M3UFileContents.Write(b1, 0, b1.Length) ' Write the M3U header line
 
 
-                            iCount = iCount + 1
+                            iState = iState + 1
                         Else
                             sPlaylistName = ""
                             ' No Case matches 5, so lines are skipped until the next "Playlist ID"
                             ' sets 6 again.
-                            iCount = 5 ' Found an exclude so waste bytes until the next playlist
+                            iState = 5 ' Found an exclude so waste bytes until the next playlist
                         End If
                         bDistinguished = False
                         bSmart = False
@@ -454,7 +454,7 @@ Public Class Form1
         Dim oReader As StreamReader
         Dim s As String
         Dim sPlaylistName As String = ""
-        Dim myID As Integer
+        Dim iState As Integer
         Dim bDistinguished As Boolean
         Dim bSmart As Boolean
         Dim bMaster As Boolean
@@ -472,11 +472,11 @@ Public Class Form1
         Do While Not IsNothing(s)
             Application.DoEvents()
 
-            If InStr(s, "<key>Playlist ID</key>") > 0 Then myID = 6
+            If InStr(s, "<key>Playlist ID</key>") > 0 Then iState = 6
 
             If InStr(s, "<key>Master</key>") > 0 Then bMaster = True
 
-            If myID = 6 Then
+            If iState = 6 Then
                 If InStr(s, "<key>Distinguished Kind</key>") > 0 Then bDistinguished = True
                 If InStr(s, "<key>Smart Info</key>") > 0 Then bSmart = True
                 If InStr(s, "<key>Name</key>") > 0 Then
@@ -507,7 +507,7 @@ Public Class Form1
                     bExclude = False
                     ' 5 stops header parsing until the next "Playlist ID", matching
                     ' ProcessTheFile.
-                    myID = 5 ' Waste bytes until the next playlist
+                    iState = 5 ' Waste bytes until the next playlist
                 End If
 
             End If
