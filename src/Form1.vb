@@ -92,7 +92,7 @@ Public Class Form1
         Dim temp As String = ""
         Dim fileloc As String = ""
         Dim sPlaylistName As String = ""
-        Dim m3u3 As String = ""
+        Dim sM3UFileName As String = ""
         Dim bDistinguished As Boolean
         Dim bSmart As Boolean
         Dim bMaster As Boolean
@@ -145,21 +145,21 @@ Public Class Form1
         End Try
 
         s = oReader.ReadLine
-        Dim sl As SortedList = New SortedList() ' create new sorted list
+        Dim trackLocations As SortedList = New SortedList() ' create new sorted list
         btnProcess.Text = "Processing..."
         btnProcess.Enabled = False ' Application.DoEvents below must not start a second run
 
         Dim iState As Integer = 0
         Dim M3UFileContents As MemoryStream = New MemoryStream(1024 * 64 * 4) ' 256K memory stream
-        Dim b1 As Byte()
-        Dim b2 As Byte()
+        Dim headerBytes As Byte()
+        Dim charBytes As Byte()
         Dim ansi As System.Text.Encoding = System.Text.Encoding.GetEncoding(Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
-        b1 = System.Text.Encoding.ASCII.GetBytes("#EXTM3U" & ControlChars.CrLf)
+        headerBytes = System.Text.Encoding.ASCII.GetBytes("#EXTM3U" & ControlChars.CrLf)
 
         ' Single pass over the file with iState as its state: 0 waits for a track's Track ID, 1
         ' for its Location, 6 reads a playlist header, 7 writes that playlist's items, and 5
         ' ignores lines until the next playlist. Tracks must come before playlists, because items
-        ' look up paths already stored in sl.
+        ' look up paths already stored in trackLocations.
         Do While Not IsNothing(s)
             Application.DoEvents()
             ' Checked outside the Select, so the flag may be set before the header; it is cleared
@@ -204,7 +204,7 @@ Public Class Form1
 
                         ' Keys are Track ID strings; SortedList.Add throws if the same ID appears
                         ' twice.
-                        sl.Add(temp, fileloc)
+                        trackLocations.Add(temp, fileloc)
                         iState = 0
                     End If
 
@@ -229,8 +229,8 @@ Public Class Form1
                                 ' flushed only here or after the loop. Excluded playlists in
                                 ' between add nothing to the buffer.
                                 If M3UFileContents.Length > 0 Then
-                                    Debug.Print("Saving playlist '" & m3u3 & "', " & M3UFileContents.Length & " bytes")
-                                    Dim outFile As String = PlaylistFilePath(sOutPath, m3u3)
+                                    Debug.Print("Saving playlist '" & sM3UFileName & "', " & M3UFileContents.Length & " bytes")
+                                    Dim outFile As String = PlaylistFilePath(sOutPath, sM3UFileName)
                                     If outFile IsNot Nothing Then My.Computer.FileSystem.WriteAllBytes(outFile, M3UFileContents.ToArray, False)
                                     M3UFileContents.SetLength(0)
                                 End If
@@ -240,11 +240,11 @@ Public Class Form1
                             End Try
                             ' The name is set after the flush so the flushed bytes go to the
                             ' previous playlist's file.
-                            m3u3 = sPlaylistName + ".m3u"
-                            Debug.Print("Accumulating tracks for playlist: " & m3u3)
+                            sM3UFileName = sPlaylistName + ".m3u"
+                            Debug.Print("Accumulating tracks for playlist: " & sM3UFileName)
                             ' The header is written first, so an included playlist with no tracks
                             ' still gets a file holding only #EXTM3U.
-                            M3UFileContents.Write(b1, 0, b1.Length) ' Write the M3U header line
+                            M3UFileContents.Write(headerBytes, 0, headerBytes.Length) ' Write the M3U header line
 
 
                             iState = iState + 1
@@ -268,26 +268,26 @@ Public Class Form1
 
                         ' The prefix is written as its own CRLF-terminated line before each entry.
                         If Len(txtPreM3UHeader.Text) > 0 Then
-                            Dim len11 As Integer = Len(txtPreM3UHeader.Text)
+                            Dim headerLength As Integer = Len(txtPreM3UHeader.Text)
                             n = 1
-                            Do While n <= len11
+                            Do While n <= headerLength
                                 ' Each character is written in the system ANSI code page, not UTF-8:
                                 ' one byte, or two where the page has two-byte characters.
-                                b2 = ansi.GetBytes(Mid(txtPreM3UHeader.Text, n, 1))
-                                M3UFileContents.Write(b2, 0, b2.Length)
+                                charBytes = ansi.GetBytes(Mid(txtPreM3UHeader.Text, n, 1))
+                                M3UFileContents.Write(charBytes, 0, charBytes.Length)
                                 n = n + 1
                             Loop
                             M3UFileContents.WriteByte(13)
                             M3UFileContents.WriteByte(10)
                         End If
 
-                        ' A Track ID missing from sl gives Nothing, and Len(Nothing) is 0, so the
-                        ' entry becomes an empty line.
-                        Dim len1 = Len(sl(temp))
+                        ' A Track ID missing from trackLocations gives Nothing, and Len(Nothing) is 0,
+                        ' so the entry becomes an empty line.
+                        Dim locationLength = Len(trackLocations(temp))
                         n = 1
-                        Do While n <= len1
-                            b2 = ansi.GetBytes(Mid(sl(temp), n, 1))
-                            M3UFileContents.Write(b2, 0, b2.Length)
+                        Do While n <= locationLength
+                            charBytes = ansi.GetBytes(Mid(trackLocations(temp), n, 1))
+                            M3UFileContents.Write(charBytes, 0, charBytes.Length)
                             n = n + 1
                         Loop
                         M3UFileContents.WriteByte(13)
@@ -303,8 +303,8 @@ Public Class Form1
         ' Write out the last playlist
         Try
             If M3UFileContents.Length > 0 Then
-                Debug.Print("Saving playlist '" & m3u3 & "', " & M3UFileContents.Length & " bytes")
-                Dim outFile As String = PlaylistFilePath(sOutPath, m3u3)
+                Debug.Print("Saving playlist '" & sM3UFileName & "', " & M3UFileContents.Length & " bytes")
+                Dim outFile As String = PlaylistFilePath(sOutPath, sM3UFileName)
                 If outFile IsNot Nothing Then My.Computer.FileSystem.WriteAllBytes(outFile, M3UFileContents.ToArray, False)
                 M3UFileContents.SetLength(0) ' Clean out stream so it can be used again for same file, or next file
             End If
