@@ -6,7 +6,7 @@ Public Class Form1
         Dim args As String() = System.Environment.GetCommandLineArgs() ' get command line args as a string array object
         Dim autoRun As Boolean ' do we auto-run with /R
         Dim n As Integer ' temp var
-        Dim cte As Integer ' temp var
+        Dim nEnd As Integer ' temp var
         Dim temp As String ' temp var
 
         ' Only an exact, case-sensitive "/R" as the first argument counts.
@@ -40,11 +40,11 @@ Public Class Form1
         End If
 
         ' The token is found case-insensitively, then the same span is replaced. Example:
-        ' "%userprofile%\Music" gives n=1 and cte=13, so the 13-character token is replaced.
+        ' "%userprofile%\Music" gives n=1 and nEnd=13, so the 13-character token is replaced.
         n = InStr(UCase(txtiTunesFile.Text), "%USERPROFILE%")
         If n > 0 Then
-            cte = InStr(n + 1, txtiTunesFile.Text, "%")
-            temp = Mid(txtiTunesFile.Text, n, cte - n + 1)
+            nEnd = InStr(n + 1, txtiTunesFile.Text, "%")
+            temp = Mid(txtiTunesFile.Text, n, nEnd - n + 1)
             txtiTunesFile.Text = txtiTunesFile.Text.Replace(temp, Environment.GetFolderPath(SpecialFolder.UserProfile))
         End If
 
@@ -87,7 +87,7 @@ Public Class Form1
         Dim oReader As StreamReader
         Dim s As String = ""
         Dim n As Integer
-        Dim cte As Integer
+        Dim nEnd As Integer
         Dim path As String
         Dim temp As String = ""
         Dim fileloc As String = ""
@@ -121,10 +121,10 @@ Public Class Form1
 
         Do
             n = InStr(n + 1, sFileIn, "\")
-            If n > 0 Then cte = n
+            If n > 0 Then nEnd = n
         Loop While n > 0
 
-        path = Mid(sFileIn, 1, cte)
+        path = Mid(sFileIn, 1, nEnd)
 
         ' A trailing backslash is needed for the Kill pattern to name files inside the folder.
         If Microsoft.VisualBasic.Right(sOutPath, 1) <> "\" Then sOutPath = sOutPath + "\"
@@ -175,17 +175,17 @@ Public Class Form1
                 Case 0 'Look for first key (Track ID)
                     If InStr(s, "<key>Track ID</key>") > 0 Then
                         n = InStr(s, "<integer>")
-                        cte = InStr(n, s, "</int")
+                        nEnd = InStr(n, s, "</int")
                         ' Example: "<key>Track ID</key><integer>42</integer>" gives n=20 and
-                        ' cte=31, so Mid(s, 29, 2) = "42". The 9 skips "<integer>".
-                        temp = Mid(s, n + 9, cte - n - 9)
+                        ' nEnd=31, so Mid(s, 29, 2) = "42". The 9 skips "<integer>".
+                        temp = Mid(s, n + 9, nEnd - n - 9)
                         iState = iState + 1
                     End If
                 Case 1 'Look for second key (Location)
                     If InStr(s, "<key>Location</key>") > 0 Then
                         n = InStr(s, "<string>")
-                        cte = InStr(n, s, "</string>")
-                        fileloc = Mid(s, n + 8, cte - n - 8)
+                        nEnd = InStr(n, s, "</string>")
+                        fileloc = Mid(s, n + 8, nEnd - n - 8)
                         fileloc = fileloc.Replace("file://localhost", "")
 
                         'Convert HTML in fileloc
@@ -213,8 +213,8 @@ Public Class Form1
                     If InStr(s, "<key>Smart Info</key>") > 0 Then bSmart = True
                     If InStr(s, "<key>Name</key>") > 0 Then
                         n = InStr(s, "<string>")
-                        cte = InStr(n, s, "</string>")
-                        sPlaylistName = Mid(s, n + 8, cte - n - 8)
+                        nEnd = InStr(n, s, "</string>")
+                        sPlaylistName = Mid(s, n + 8, nEnd - n - 8)
                     End If
 
                     If InStr(s, "<data>") > 0 Or InStr(s, "<array>") > 0 Then ' Signifies end of the 'header' info
@@ -263,8 +263,8 @@ Public Class Form1
                 Case 7
                     If InStr(s, "<key>Track ID</key>") > 0 Then ' Play items sought here, appended to existing per-playlist file
                         n = InStr(s, "<integer>")
-                        cte = InStr(n, s, "</integer>")
-                        temp = Mid(s, n + 9, cte - n - 9)
+                        nEnd = InStr(n, s, "</integer>")
+                        temp = Mid(s, n + 9, nEnd - n - 9)
 
                         ' The prefix is written as its own CRLF-terminated line before each entry.
                         If Len(txtPreM3UHeader.Text) > 0 Then
@@ -331,17 +331,17 @@ Public Class Form1
     Private Sub BtniTunesFile_Click(sender As Object, e As EventArgs) Handles BtniTunesFile.Click
 
         Dim n As Integer
-        Dim cte As Integer
+        Dim nEnd As Integer
         Dim path As String
 
         Do
             n = InStr(n + 1, txtiTunesFile.Text.Replace("/", "\"), "\")
-            If n > 0 Then cte = n
+            If n > 0 Then nEnd = n
         Loop While n > 0
 
-        path = Mid(txtiTunesFile.Text, 1, cte)
+        path = Mid(txtiTunesFile.Text, 1, nEnd)
 
-        ' The dialog starts in the folder of the current path. With no \ or /, cte stays 0 and
+        ' The dialog starts in the folder of the current path. With no \ or /, nEnd stays 0 and
         ' the start folder is empty.
         Using file As New OpenFileDialog
             file.Title = "Choose iTunes XML file"
@@ -369,7 +369,7 @@ Public Class Form1
     Private Function HTMLtoASCII(ByVal s2 As String) As String
         Dim n As Integer
         Dim str1 As String
-        Dim cte As Integer
+        Dim nEnd As Integer
         Dim temp As String
         Dim temp2 As String
 
@@ -384,30 +384,30 @@ Public Class Form1
                 ' The search goes on after the decoded text, so a "%" that it holds is kept.
                 Do While InStr(n + 1, s2, "%") > 0
                     n = InStr(n + 1, s2, "%")
-                    cte = n + 3
+                    nEnd = n + 3
                     ' Consecutive %XX groups decode together, so multi-byte sequences like
                     ' "%C3%A9" become one character ("é").
-                    Do While Mid(s2, cte, 1) = "%"
-                        cte = cte + 3
+                    Do While Mid(s2, nEnd, 1) = "%"
+                        nEnd = nEnd + 3
                     Loop
-                    temp = Mid(s2, n, cte - n)
+                    temp = Mid(s2, n, nEnd - n)
                     temp2 = System.Net.WebUtility.UrlDecode(temp)
-                    s2 = Mid(s2, 1, n - 1) + temp2 + Mid(s2, cte, 999)
+                    s2 = Mid(s2, 1, n - 1) + temp2 + Mid(s2, nEnd, 999)
                     n = n + Len(temp2) - 1
 
                 Loop
             End If
         End If
 
-        ' Handles numeric entities with up to three digits. Example: "&#38;" has cte-n = 4, so
+        ' Handles numeric entities with up to three digits. Example: "&#38;" has nEnd-n = 4, so
         ' Chr(38) = "&" replaces every occurrence. Any other "&#" is kept, and the search goes on
         ' after it.
         n = InStr(s2, "&#")
         Do While n > 0
-            cte = InStr(n, s2, ";")
-            If (cte > n And (cte - n) < 6) Then
-                temp = Mid(s2, n, cte - n + 1)
-                str1 = Chr(Val(Mid(temp, 3, cte - n - 2)))
+            nEnd = InStr(n, s2, ";")
+            If (nEnd > n And (nEnd - n) < 6) Then
+                temp = Mid(s2, n, nEnd - n + 1)
+                str1 = Chr(Val(Mid(temp, 3, nEnd - n - 2)))
                 s2 = s2.Replace(temp, str1)
             End If
             n = InStr(n + 1, s2, "&#")
@@ -432,7 +432,7 @@ Public Class Form1
 
     Private Sub BtnPlaylistExcludes_Click(sender As Object, e As EventArgs) Handles btnPlaylistExcludes.Click
         Dim n As Integer
-        Dim cte As Integer
+        Dim nEnd As Integer
         Dim temp As String
         Dim sl As String
 
@@ -481,8 +481,8 @@ Public Class Form1
                 If InStr(s, "<key>Smart Info</key>") > 0 Then bSmart = True
                 If InStr(s, "<key>Name</key>") > 0 Then
                     n = InStr(s, "<string>")
-                    cte = InStr(n, s, "</string>")
-                    temp = Mid(s, n + 8, cte - n - 8)
+                    nEnd = InStr(n, s, "</string>")
+                    temp = Mid(s, n + 8, nEnd - n - 8)
                     sPlaylistName = temp
                 End If
 
