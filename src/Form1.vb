@@ -196,7 +196,7 @@ Public Class Form1
                         ' Pairs are applied in order, each to the previous result, so an earlier
                         ' pair can change what a later one matches.
                         Do While n < transformList.Count - 1
-                            fileloc = fileloc.Replace(transformList(n).ToString, transformList(n + 1).ToString)
+                            fileloc = fileloc.Replace(transformList(n), transformList(n + 1))
                             n = n + 2
                         Loop
 
@@ -434,7 +434,6 @@ Public Class Form1
         Dim n As Integer
         Dim nEnd As Integer
         Dim temp As String
-        Dim sl As String
 
 
         GroupBox1.Visible = True
@@ -460,9 +459,8 @@ Public Class Form1
         Dim bMaster As Boolean
         Dim bExclude As Boolean
 
-        sl = txtiTunesFile.Text
         Try
-            oReader = New StreamReader(sl)
+            oReader = New StreamReader(txtiTunesFile.Text)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Could not open iTunes file!", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -482,8 +480,7 @@ Public Class Form1
                 If InStr(s, "<key>Name</key>") > 0 Then
                     n = InStr(s, "<string>")
                     nEnd = InStr(n, s, "</string>")
-                    temp = Mid(s, n + 8, nEnd - n - 8)
-                    sPlaylistName = temp
+                    sPlaylistName = Mid(s, n + 8, nEnd - n - 8)
                 End If
 
                 If InStr(s, "<data>") > 0 Or InStr(s, "<array>") > 0 Then ' Signifies end of the 'header' info
@@ -493,13 +490,11 @@ Public Class Form1
                     End If
 
 
-                    Dim Ind As Integer = excludeList.IndexOf(sPlaylistName)
-                    Dim bEx As Boolean = Not Ind = -1
+                    Dim bEx As Boolean = excludeList.IndexOf(sPlaylistName) <> -1
                     ' With the system filter on, system playlists are not offered at all, so they
                     ' cannot be checked.
                     If Not (bExclude And chkExcludeSystemPlaylists.Checked) Then CheckedListBox1.Items.Add(sPlaylistName, bEx)
 
-                    bEx = False
                     sPlaylistName = ""
                     bDistinguished = False
                     bSmart = False
