@@ -88,7 +88,6 @@ Public Class Form1
         Dim s As String = ""
         Dim n As Integer
         Dim nEnd As Integer
-        Dim path As String
         Dim temp As String = ""
         Dim fileloc As String = ""
         Dim sPlaylistName As String = ""
@@ -118,13 +117,6 @@ Public Class Form1
         For Each temp In sExcludes
             excludeList.Add(Trim(temp))
         Next
-
-        Do
-            n = InStr(n + 1, sFileIn, "\")
-            If n > 0 Then nEnd = n
-        Loop While n > 0
-
-        path = Mid(sFileIn, 1, nEnd)
 
         ' A trailing backslash is needed for the Kill pattern to name files inside the folder.
         If Microsoft.VisualBasic.Right(sOutPath, 1) <> "\" Then sOutPath = sOutPath + "\"
